@@ -7,16 +7,14 @@ Public Class Form2
     Public strRecNumber As String
 
     ''' <summary>
-    ''' Runs on every show, not only the first, because Form1 opens one record after another
-    ''' through the same default instance.
+    ''' Runs on every ShowDialog, because closing a dialog destroys its window, so each record
+    ''' that Form1 opens through the same default instance shows its own data.
     ''' </summary>
-    Private Sub Form2_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
+    Private Sub Form2_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         Dim conDB As System.Data.OleDb.OleDbConnection
         Dim cmdDB As System.Data.OleDb.OleDbCommand
         Dim ds As System.Data.OleDb.OleDbDataReader
-
-        If Me.Visible = False Then Exit Sub
 
         Label1.Text = ""
 
