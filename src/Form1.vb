@@ -208,7 +208,7 @@ Public Class Form1
         Dim intIndex As Integer
 
         Dim strConnection As String
-        Dim conDB As System.Data.OleDb.OleDbConnection
+        Dim conDB As System.Data.OleDb.OleDbConnection = Nothing
         Dim cmdDB As System.Data.OleDb.OleDbCommand
         Dim ds As System.Data.OleDb.OleDbDataReader
         Dim strSQLStatement As String
@@ -283,6 +283,14 @@ Public Class Form1
             End If
 
         Catch ex As Exception
+
+            ' A failed poll is told in the tray balloon, and the connection is closed. Timer2 keeps
+            ' polling, so the list comes back once the database can be read again.
+            If conDB IsNot Nothing Then conDB.Close()
+            NotifyIcon1.BalloonTipIcon = ToolTipIcon.Error
+            NotifyIcon1.BalloonTipTitle = "NewBaby Queue - Database Error"
+            NotifyIcon1.BalloonTipText = "An Error Occurred Reading the database file. " & ex.Message
+            NotifyIcon1.ShowBalloonTip(10000)
 
         End Try
 

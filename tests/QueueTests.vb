@@ -119,6 +119,11 @@ Public Class QueueTests
         frmMain.ReloadListToolStripMenuItem.PerformClick()
 
         Assert.Equal({"2|102|Mary Roe|08:15 AM|Dr. Smith|", "4|104|Liz Low|08:15 AM|Dr. Smith|"}, Rows(frmMain))
+
+        ' A poll that can't read the database says so in the tray balloon.
+        IO.File.Move(strFolder & "/NewBabyDB.mdb", strFolder & "/away.mdb")
+        frmMain.ReloadListToolStripMenuItem.PerformClick()
+        Assert.StartsWith("An Error Occurred Reading the database file. ", frmMain.NotifyIcon1.BalloonTipText)
     End Sub
 
     <Fact>
