@@ -12,7 +12,7 @@ Public Class Form2
     ''' </summary>
     Private Sub Form2_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
-        Dim conDB As System.Data.OleDb.OleDbConnection
+        Dim conDB As System.Data.OleDb.OleDbConnection = Nothing
         Dim cmdDB As System.Data.OleDb.OleDbCommand
         Dim ds As System.Data.OleDb.OleDbDataReader
 
@@ -39,6 +39,7 @@ Public Class Form2
 
         Catch ex As Exception
 
+            If conDB IsNot Nothing Then conDB.Close()
             MessageBox.Show("An Error Occurred Reading the record: " & ex.Message, "NewBaby - Record")
 
         End Try
@@ -84,7 +85,7 @@ Public Class Form2
     ''' </summary>
     Private Sub fncUpdateRecord(ByVal strSQLStatement As String, ByVal strValue As String)
 
-        Dim conDB As System.Data.OleDb.OleDbConnection
+        Dim conDB As System.Data.OleDb.OleDbConnection = Nothing
         Dim cmdDB As System.Data.OleDb.OleDbCommand
 
         Try
@@ -100,6 +101,7 @@ Public Class Form2
 
         Catch ex As Exception
 
+            If conDB IsNot Nothing Then conDB.Close()
             MessageBox.Show("An Error Occurred Updating the record: " & ex.Message, "NewBaby - Record")
 
         End Try

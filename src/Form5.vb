@@ -15,12 +15,12 @@ Public Class Form5
     Public Sub fncExportToFile(ByVal strFileName As String)
 
         Dim strConnection As String
-        Dim conDB As System.Data.OleDb.OleDbConnection
+        Dim conDB As System.Data.OleDb.OleDbConnection = Nothing
         Dim cmdDB As System.Data.OleDb.OleDbCommand
         Dim ds As System.Data.OleDb.OleDbDataReader
         Dim strPassword As String
         Dim strLine As String
-        Dim fsMyFile As System.IO.StreamWriter
+        Dim fsMyFile As System.IO.StreamWriter = Nothing
 
         strPassword = "YOUR_DB_PASSWORD"
 
@@ -52,6 +52,8 @@ Public Class Form5
 
         Catch ex As Exception
 
+            If fsMyFile IsNot Nothing Then fsMyFile.Close()
+            If conDB IsNot Nothing Then conDB.Close()
             MessageBox.Show("An Error Occurred Exporting the records: " & ex.Message, "NewBaby - Export To Excel")
 
         End Try
