@@ -35,7 +35,7 @@ Partial Class Form1
         Me.FileToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ExitToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SendToSystemTrayToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ReloadListToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.TestRobotVoiceToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ExportToExcelToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -108,7 +108,7 @@ Partial Class Form1
         '
         'FileToolStripMenuItem
         '
-        Me.FileToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ExitToolStripMenuItem, Me.ToolStripSeparator1, Me.ToolStripMenuItem1, Me.ReloadListToolStripMenuItem, Me.TestRobotVoiceToolStripMenuItem, Me.ExportToExcelToolStripMenuItem})
+        Me.FileToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ExitToolStripMenuItem, Me.ToolStripSeparator1, Me.SendToSystemTrayToolStripMenuItem, Me.ReloadListToolStripMenuItem, Me.TestRobotVoiceToolStripMenuItem, Me.ExportToExcelToolStripMenuItem})
         Me.FileToolStripMenuItem.Name = "FileToolStripMenuItem"
         Me.FileToolStripMenuItem.Size = New System.Drawing.Size(35, 20)
         Me.FileToolStripMenuItem.Text = "File"
@@ -125,12 +125,12 @@ Partial Class Form1
         Me.ToolStripSeparator1.Name = "ToolStripSeparator1"
         Me.ToolStripSeparator1.Size = New System.Drawing.Size(184, 6)
         '
-        'ToolStripMenuItem1
+        'SendToSystemTrayToolStripMenuItem
         '
-        Me.ToolStripMenuItem1.Image = CType(resources.GetObject("ToolStripMenuItem1.Image"), System.Drawing.Image)
-        Me.ToolStripMenuItem1.Name = "ToolStripMenuItem1"
-        Me.ToolStripMenuItem1.Size = New System.Drawing.Size(187, 22)
-        Me.ToolStripMenuItem1.Text = "Send To System Tray"
+        Me.SendToSystemTrayToolStripMenuItem.Image = CType(resources.GetObject("SendToSystemTrayToolStripMenuItem.Image"), System.Drawing.Image)
+        Me.SendToSystemTrayToolStripMenuItem.Name = "SendToSystemTrayToolStripMenuItem"
+        Me.SendToSystemTrayToolStripMenuItem.Size = New System.Drawing.Size(187, 22)
+        Me.SendToSystemTrayToolStripMenuItem.Text = "Send To System Tray"
         '
         'ReloadListToolStripMenuItem
         '
@@ -251,7 +251,7 @@ Partial Class Form1
     Friend WithEvents ColumnHeader6 As System.Windows.Forms.ColumnHeader
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SendToSystemTrayToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents AboutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents HelpOtherSoftwareToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents TestRobotVoiceToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

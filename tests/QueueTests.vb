@@ -221,7 +221,7 @@ Public Class QueueTests
         Assert.False(frmMain.IsDisposed)
 
         frmMain.OpenNewBabyToolStripMenuItem.PerformClick()
-        frmMain.ToolStripMenuItem1.PerformClick()
+        frmMain.SendToSystemTrayToolStripMenuItem.PerformClick()
         Assert.False(frmMain.Visible)
     End Sub
 
