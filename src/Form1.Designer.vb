@@ -37,7 +37,7 @@ Partial Class Form1
         Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
         Me.SendToSystemTrayToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ReloadListToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.TestRobotVoiceToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.TestPopUpAlertToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ExportToExcelToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.AboutToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.HelpOtherSoftwareToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -108,7 +108,7 @@ Partial Class Form1
         '
         'FileToolStripMenuItem
         '
-        Me.FileToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ExitToolStripMenuItem, Me.ToolStripSeparator1, Me.SendToSystemTrayToolStripMenuItem, Me.ReloadListToolStripMenuItem, Me.TestRobotVoiceToolStripMenuItem, Me.ExportToExcelToolStripMenuItem})
+        Me.FileToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ExitToolStripMenuItem, Me.ToolStripSeparator1, Me.SendToSystemTrayToolStripMenuItem, Me.ReloadListToolStripMenuItem, Me.TestPopUpAlertToolStripMenuItem, Me.ExportToExcelToolStripMenuItem})
         Me.FileToolStripMenuItem.Name = "FileToolStripMenuItem"
         Me.FileToolStripMenuItem.Size = New System.Drawing.Size(35, 20)
         Me.FileToolStripMenuItem.Text = "File"
@@ -139,11 +139,11 @@ Partial Class Form1
         Me.ReloadListToolStripMenuItem.Size = New System.Drawing.Size(187, 22)
         Me.ReloadListToolStripMenuItem.Text = "Reload List"
         '
-        'TestRobotVoiceToolStripMenuItem
+        'TestPopUpAlertToolStripMenuItem
         '
-        Me.TestRobotVoiceToolStripMenuItem.Name = "TestRobotVoiceToolStripMenuItem"
-        Me.TestRobotVoiceToolStripMenuItem.Size = New System.Drawing.Size(187, 22)
-        Me.TestRobotVoiceToolStripMenuItem.Text = "Test PopUp Alert"
+        Me.TestPopUpAlertToolStripMenuItem.Name = "TestPopUpAlertToolStripMenuItem"
+        Me.TestPopUpAlertToolStripMenuItem.Size = New System.Drawing.Size(187, 22)
+        Me.TestPopUpAlertToolStripMenuItem.Text = "Test PopUp Alert"
         '
         'ExportToExcelToolStripMenuItem
         '
@@ -254,7 +254,7 @@ Partial Class Form1
     Friend WithEvents SendToSystemTrayToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents AboutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents HelpOtherSoftwareToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents TestRobotVoiceToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TestPopUpAlertToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PurchaseToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PurchaseOnlineToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip

@@ -322,13 +322,13 @@ Public Class Form1
 
     End Sub
 
-    Private Sub TestRobotVoiceToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TestRobotVoiceToolStripMenuItem.Click
+    Private Sub TestPopUpAlertToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TestPopUpAlertToolStripMenuItem.Click
 
 
-        Dim strRobotSoundFile As String
-        strRobotSoundFile = "C:\WINDOWS\Media\ringin.wav"
+        Dim strSoundFile As String
+        strSoundFile = "C:\WINDOWS\Media\ringin.wav"
 
-        If System.IO.File.Exists(strRobotSoundFile) Then
+        If System.IO.File.Exists(strSoundFile) Then
             My.Computer.Audio.Play("C:\WINDOWS\Media\ringin.wav")
         Else
             MessageBox.Show("The file C:\WINDOWS\Media\ringin.wav was not found on this computer. You should reinstall this application.", "NewBaby Queue - Sound File Not Found", MessageBoxButtons.OK, MessageBoxIcon.Error)

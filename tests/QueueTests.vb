@@ -203,7 +203,7 @@ Public Class QueueTests
         Dim frmMain As Form1 = Start()
         Dim blMessageShown As Boolean = False
 
-        WhileDialogOpen("NewBaby Queue - Sound File Not Found", Sub() frmMain.TestRobotVoiceToolStripMenuItem.PerformClick(), Sub() blMessageShown = True)
+        WhileDialogOpen("NewBaby Queue - Sound File Not Found", Sub() frmMain.TestPopUpAlertToolStripMenuItem.PerformClick(), Sub() blMessageShown = True)
 
         Assert.True(blMessageShown)
         Assert.Equal("NewBaby Alert Test", Forms.Form4.Label1.Text)
