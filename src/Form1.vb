@@ -329,7 +329,7 @@ Public Class Form1
         strSoundFile = "C:\WINDOWS\Media\ringin.wav"
 
         If System.IO.File.Exists(strSoundFile) Then
-            My.Computer.Audio.Play("C:\WINDOWS\Media\ringin.wav")
+            My.Computer.Audio.Play(strSoundFile)
         Else
             MessageBox.Show("The file C:\WINDOWS\Media\ringin.wav was not found on this computer. You should reinstall this application.", "NewBaby Queue - Sound File Not Found", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
